@@ -52,6 +52,14 @@ Public Class frmTX
     End Sub
 
     ''' <summary>
+    ''' frmSwitcher, the main form, stays hidden behind this window, so its close box quits the
+    ''' program as the Quit button does.
+    ''' </summary>
+    Private Sub frmTX_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If e.CloseReason = CloseReason.UserClosing Then frmSwitcher.Quit_App()
+    End Sub
+
+    ''' <summary>
     ''' Startup order matters: settings must be loaded before the sound device name is turned into
     ''' an ID and before the mode sets the preview offset, and the video library is initialised
     ''' before any camera can be opened.
@@ -116,6 +124,9 @@ Public Class frmTX
             End If
         Catch
         End Try
+
+        ' Touchscreen Mode opens the touch panel over this window to pick the mode.
+        If Not GbDesktopMode Then frmModeSelection.Show(Me)
     End Sub
 
     ''' <summary>
@@ -522,6 +533,16 @@ Public Class frmTX
         End If
     End Sub
 
+    ''' <summary>
+    ''' Checks the mode button for GiMode (0 to 13), as Load_Settings does, so its handler applies the
+    ''' preview offset. The touch panel calls this when it closes.
+    ''' </summary>
+    Public Sub Show_Current_Mode()
+        Dim optModes() As RadioButton = {opt8BW, opt12BW, opt12col, opt24col, opt36col, opt72col, optMartin1, _
+            optMartin2, optScottie1, optScottie2, optScottieDX, optPD120, optPD180, optPD240}
+        If GiMode >= 0 And GiMode <= 13 Then optModes(GiMode).Checked = True
+    End Sub
+
     Private Sub cmbHeader_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbHeader.SelectedIndexChanged
         Dim cm As Bitmap
         cm = fnAdd_Header(pbTX.Image, cmbHeader.Text)
@@ -686,7 +707,7 @@ Public Class frmTX
     ''' <summary>
     ''' Runs once after activation, restoring the normal window state and switching itself off.
     ''' </summary>
-    Private Sub timerStartUp_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub timerStartUp_Tick(sender As System.Object, e As System.EventArgs) Handles timerStartup.Tick
         ' Attempt to force the task bar icon to disappear while permanently minimising the program 
         WindowState = FormWindowState.Normal
         timerStartup.Enabled = False

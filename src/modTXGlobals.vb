@@ -45,6 +45,7 @@ Module modTXGlobals
     Public GbDateTimeStamp As Boolean
     Public GbLiveWebcamStamp As Boolean
     Public GbCallsignCaption As Boolean
+    Public GbDesktopMode As Boolean
     Public GbTone1750 As Boolean
     Public GiBeaconInterval As Integer
     Public GbBeaconCam As Boolean

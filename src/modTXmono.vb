@@ -18,7 +18,7 @@ Module modTXmono
             VIS("01000001")
         ElseIf GiMode = 1 Then
             Create_BW_Timing_Vector(6000, 2000, 575, 160, 120)
-            VIS("01100001")
+            VIS("01100000")
         End If
 
         Using fbm As New FastPix(bm)

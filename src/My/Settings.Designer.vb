@@ -223,6 +223,126 @@ Namespace My
                 Me("FormLeft") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property BeaconCam() As Boolean
+            Get
+                Return CType(Me("BeaconCam"),Boolean)
+            End Get
+            Set
+                Me("BeaconCam") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("none")>  _
+        Public Property CamName() As String
+            Get
+                Return CType(Me("CamName"),String)
+            End Get
+            Set
+                Me("CamName") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("-1")>  _
+        Public Property CamID() As Integer
+            Get
+                Return CType(Me("CamID"),Integer)
+            End Get
+            Set
+                Me("CamID") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("White")>  _
+        Public Property textColour() As Global.System.Drawing.Color
+            Get
+                Return CType(Me("textColour"),Global.System.Drawing.Color)
+            End Get
+            Set
+                Me("textColour") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Black")>  _
+        Public Property outlineColour() As Global.System.Drawing.Color
+            Get
+                Return CType(Me("outlineColour"),Global.System.Drawing.Color)
+            End Get
+            Set
+                Me("outlineColour") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Arial Black, 56pt, style=Bold")>  _
+        Public Property CaptionFont() As Global.System.Drawing.Font
+            Get
+                Return CType(Me("CaptionFont"),Global.System.Drawing.Font)
+            End Get
+            Set
+                Me("CaptionFont") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property Tone1750() As Boolean
+            Get
+                Return CType(Me("Tone1750"),Boolean)
+            End Get
+            Set
+                Me("Tone1750") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property BeaconOnAtStartup() As Boolean
+            Get
+                Return CType(Me("BeaconOnAtStartup"),Boolean)
+            End Get
+            Set
+                Me("BeaconOnAtStartup") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property LastImageFilename() As String
+            Get
+                Return CType(Me("LastImageFilename"),String)
+            End Get
+            Set
+                Me("LastImageFilename") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property LoadLastImage() As Boolean
+            Get
+                Return CType(Me("LoadLastImage"),Boolean)
+            End Get
+            Set
+                Me("LoadLastImage") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
