@@ -54,13 +54,15 @@ Namespace NAudio.Wave
             Dim iCount As Integer = Threading.Interlocked.Increment(iFileCount)
             Dim sFileName As String = Path.Combine(sDir, "WebcamTX-" & DateTime.Now.ToString("yyyyMMdd-HHmmss") & "-" & iCount & ".wav")
             Dim abBuffer(wpSource.WaveFormat.AverageBytesPerSecond - 1) As Byte
-            Using wfw As New WaveFileWriter(sFileName, wpSource.WaveFormat)
+            ' Written under a temporary name, so a file with the .wav name is always complete.
+            Using wfw As New WaveFileWriter(sFileName & ".part", wpSource.WaveFormat)
                 Dim iRead As Integer = wpSource.Read(abBuffer, 0, abBuffer.Length)
                 Do While iRead > 0
                     wfw.Write(abBuffer, 0, iRead)
                     iRead = wpSource.Read(abBuffer, 0, abBuffer.Length)
                 Loop
             End Using
+            File.Move(sFileName & ".part", sFileName)
             wpSource = Nothing
         End Sub
 
