@@ -68,20 +68,20 @@ Public Class frmConfig
     End Sub
 
     Private Sub cmdTextColour_Click(sender As System.Object, e As System.EventArgs) Handles cmdTextColour.Click
-        ColorDialog1.Color = McTextColour
-        If ColorDialog1.ShowDialog() = DialogResult.OK Then
-            McTextColour = ColorDialog1.Color
-            Show_Caption_Style()
-        End If
+        McTextColour = fnChoose_Colour(McTextColour)
+        Show_Caption_Style()
     End Sub
 
     Private Sub cmdOutlineColour_Click(sender As System.Object, e As System.EventArgs) Handles cmdOutlineColour.Click
-        ColorDialog1.Color = McOutlineColour
-        If ColorDialog1.ShowDialog() = DialogResult.OK Then
-            McOutlineColour = ColorDialog1.Color
-            Show_Caption_Style()
-        End If
+        McOutlineColour = fnChoose_Colour(McOutlineColour)
+        Show_Caption_Style()
     End Sub
+
+    Private Function fnChoose_Colour(c As Color) As Color
+        ColorDialog1.Color = c
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then c = ColorDialog1.Color
+        Return c
+    End Function
 
     ''' <summary>
     ''' Applies every choice; the sound device only when one is chosen, as its ID comes from the

@@ -90,21 +90,22 @@ Friend Module Harness
 
     ''' <summary>
     ''' Runs the action while a timer on this thread answers what opens modally: each message box is
-    ''' closed and its title returned, and answer, when given, runs once on the first other dialog.
+    ''' closed and its title returned, and each other dialog gets the next of the answers, once.
     ''' </summary>
-    Public Function fnAnswer_Dialogs(action As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
+    Public Function fnAnswer_Dialogs(action As Action, ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim sTitles As New List(Of String)
+        Dim qAnswers As New Queue(Of Action(Of Form))(answers)
+        Dim fAnswered As New HashSet(Of Form)
         Using tm As New Windows.Forms.Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If f.InvokeRequired OrElse Not f.Modal Then Continue For
+                                        If f.InvokeRequired OrElse Not f.Modal OrElse fAnswered.Contains(f) Then Continue For
                                         If f.GetType.Name.Contains("MessageBox") Then
                                             sTitles.Add(f.Text)
                                             f.Close()
-                                        ElseIf answer IsNot Nothing Then
-                                            Dim a As Action(Of Form) = answer
-                                            answer = Nothing
-                                            a(f)
+                                        ElseIf qAnswers.Count > 0 Then
+                                            fAnswered.Add(f)
+                                            qAnswers.Dequeue()(f)
                                         End If
                                     Next
                                 End Sub

@@ -202,6 +202,7 @@ Public Class JobTests
                 Save_Picture(Path.Combine(sCameraDir, "CamA.png"), Color.Red, 64, 48)
                 Save_Picture(Path.Combine(sCameraDir, "CamB.png"), Color.Blue, 64, 48)
                 Start_Desktop()
+                Forms.frmTX.chkCallsign.Checked = True
                 Dim cmbCameraItems As New List(Of String)
                 fnAnswer_Dialogs(Sub() Forms.frmTX.cmdConfig.PerformClick(),
                                  Sub(f)
@@ -212,13 +213,24 @@ Public Class JobTests
                                      dlg.cmbCamera.SelectedIndex = 2
                                      dlg.txtCallsign.Text = "M0XYZ"
                                      dlg.chkLoadLastImage.Checked = True
-                                     dlg.cmdOK.PerformClick()
+                                     ' After this answer returns, so that the timer can answer the colour dialog.
+                                     dlg.BeginInvoke(New MethodInvoker(Sub()
+                                                                           dlg.cmdTextColour.PerformClick()
+                                                                           dlg.cmdOK.PerformClick()
+                                                                       End Sub))
+                                 End Sub,
+                                 Sub(f)
+                                     Forms.frmConfig.ColorDialog1.Color = Color.Red
+                                     f.DialogResult = DialogResult.OK
                                  End Sub)
                 Assert.Equal({"none", "CamA", "CamB"}, cmbCameraItems)
                 Assert.Equal(0, GiSoundOutID)
                 Assert.Equal(1, GiCamID)
                 Assert.True(GbLoadLastImage)
                 Assert.Equal("CamB", Forms.frmTX.lblCamera.Text)
+                Assert.Equal(Color.Red.ToArgb, GtextColour.ToArgb)
+                Dim bm As Bitmap = Forms.frmTX.pbTX.Image
+                Assert.Contains(Color.Red.ToArgb, Enumerable.Range(0, 300).Select(Function(x) bm.GetPixel(x, 60).ToArgb))
                 Assert.Equal("Sound device : Speakers (" & sDevice & ") | PTT COM port : COM7 | Webcam : CamB | My callsign : M0XYZ", Forms.frmTX.lblStatus.Text)
 
                 fnAnswer_Dialogs(Sub() Forms.frmTX.cmdConfig.PerformClick(),
