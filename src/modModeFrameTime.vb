@@ -34,9 +34,11 @@ Module modModeFrameTime
                 i = 126
             Case 12
                 i = 187
+            Case 13
+                i = 248
         End Select
 
-        ' Adds a fixed 12 to the table value, so mode 3 gives 36. An index outside 0 to 12 leaves
+        ' Adds a fixed 12 to the table value, so mode 3 gives 36. An index outside 0 to 13 leaves
         ' i at 0 and returns 12.
         fnBeaconMinTime = i + 12
     End Function

@@ -6,7 +6,8 @@ Public Class SendTests
 
     ''' <summary>
     ''' One mode of each family: its VIS code, and a picture whose length the timing vector gives to
-    ''' within a sample of the mode's line time, between the leading and closing bleeps.
+    ''' within a sample of the mode's line time, between the leading and closing bleeps; the mode's
+    ''' shortest beacon interval outlasts the send.
     ''' </summary>
     <Theory>
     <InlineData(1, "01100000", 12.0, 120 * 162)>
@@ -15,6 +16,7 @@ Public Class SendTests
     <InlineData(6, "00110101", 114.290176, 256 * 965)>
     <InlineData(8, "00111100", 109.62432, 256 * 964)>
     <InlineData(11, "11111010", 126.10304, 248 * 2562)>
+    <InlineData(13, "10000111", 248.0, 248 * 2562)>
     Public Sub Send_Carries_The_VIS_Code_And_The_Timed_Picture(iMode As Integer, sVIS As String, dSeconds As Double, iEntries As Integer)
         Run(Sub()
                 Start_Desktop()
@@ -24,6 +26,7 @@ Public Class SendTests
                 Dim iPicture As Integer = GiTimeVector.Take(iEntries).Sum()
                 Assert.InRange(iPicture, dSeconds * 11025 - 2, dSeconds * 11025 + 2)
                 Assert.Equal(fnBleeps() + 10 * fnSamples(0.03) + iPicture + fnBleeps() + 11024, abWav.Length)
+                Assert.True(fnBeaconMinTime(iMode) >= abWav.Length / 11025, "a beacon could start a send while the last is on air")
             End Sub)
     End Sub
 
