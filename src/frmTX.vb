@@ -534,13 +534,40 @@ Public Class frmTX
     End Sub
 
     ''' <summary>
-    ''' Checks the mode button for GiMode (0 to 13), as Load_Settings does, so its handler applies the
-    ''' preview offset. The touch panel calls this when it closes.
+    ''' Checks the mode button for GiMode (0 to 13), so its handler applies the preview offset.
+    ''' Load_Settings calls this at startup, and the touch panel when it closes.
     ''' </summary>
     Public Sub Show_Current_Mode()
-        Dim optModes() As RadioButton = {opt8BW, opt12BW, opt12col, opt24col, opt36col, opt72col, optMartin1, _
-            optMartin2, optScottie1, optScottie2, optScottieDX, optPD120, optPD180, optPD240}
-        If GiMode >= 0 And GiMode <= 13 Then optModes(GiMode).Checked = True
+        Select Case GiMode
+            Case 0
+                opt8BW.Checked = True
+            Case 1
+                opt12BW.Checked = True
+            Case 2
+                opt12col.Checked = True
+            Case 3
+                opt24col.Checked = True
+            Case 4
+                opt36col.Checked = True
+            Case 5
+                opt72col.Checked = True
+            Case 6
+                optMartin1.Checked = True
+            Case 7
+                optMartin2.Checked = True
+            Case 8
+                optScottie1.Checked = True
+            Case 9
+                optScottie2.Checked = True
+            Case 10
+                optScottieDX.Checked = True
+            Case 11
+                optPD120.Checked = True
+            Case 12
+                optPD180.Checked = True
+            Case 13
+                optPD240.Checked = True
+        End Select
     End Sub
 
     Private Sub cmbHeader_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbHeader.SelectedIndexChanged

@@ -60,36 +60,7 @@ Module modSettings
 
         ' Mode numbers 0 to 13 each select one option button. Any other stored value leaves all
         ' mode buttons as they were.
-        Select Case GiMode
-            Case 0
-                frmTX.opt8BW.Checked = True
-            Case 1
-                frmTX.opt12BW.Checked = True
-            Case 2
-                frmTX.opt12col.Checked = True
-            Case 3
-                frmTX.opt24col.Checked = True
-            Case 4
-                frmTX.opt36col.Checked = True
-            Case 5
-                frmTX.opt72col.Checked = True
-            Case 6
-                frmTX.optMartin1.Checked = True
-            Case 7
-                frmTX.optMartin2.Checked = True
-            Case 8
-                frmTX.optScottie1.Checked = True
-            Case 9
-                frmTX.optScottie2.Checked = True
-            Case 10
-                frmTX.optScottieDX.Checked = True
-            Case 11
-                frmTX.optPD120.Checked = True
-            Case 12
-                frmTX.optPD180.Checked = True
-            Case 13
-                frmTX.optPD240.Checked = True
-        End Select
+        frmTX.Show_Current_Mode()
 
         ' "none" marks that no camera is chosen, so only a real name triggers the device lookup,
         ' and that lookup may reset the name back to "none".
