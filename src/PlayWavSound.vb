@@ -170,6 +170,11 @@ Public Class PlayWavSound
             'those bytes around, copying them, manipulating them isn't
             'really that difficult.
             Dim r As Integer = waveOutOpen(hWaveOut, deviceID, wavFormat, mCallBack, 0, CALLBACK_FUNCTION)
+            ' A busy or missing device plays nothing, so the end is signalled now and reported below.
+            If r <> MMSYSERR_NOERROR Then
+                modTXGlobals.GbTXfinished = True
+                Throw New Exception("The sound output device could not be opened (error " & r & ").")
+            End If
 
             'prepare(lock) this buffer for playback
             waveOutPrepareHeader(hWaveOut, wavHead, Len(wavHead))

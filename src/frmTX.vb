@@ -265,7 +265,7 @@ Public Class frmTX
         If fnGrab_Image() Then
             vsp1.Visible = False
             vsp1.SignalToStop()
-            chkPreview.Checked = False
+            Camera_Off()
         End If
     End Sub
 
@@ -657,7 +657,7 @@ Public Class frmTX
         Dim fd As OpenFileDialog = New OpenFileDialog()
         Dim strFileName As String
         fd.Title = "Browse for Image Files"
-        fd.InitialDirectory = CStr(39)
+        fd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
         fd.Filter = "All files (*.*)|*.*"
         fd.FilterIndex = 1
         fd.RestoreDirectory = False
@@ -666,11 +666,19 @@ Public Class frmTX
             strFileName = fd.FileName
 
             Dim bmOldImage As Bitmap
-            bmOldImage = fnLoad_Image(strFileName)
+            Try
+                bmOldImage = fnLoad_Image(strFileName)
+            Catch ex As Exception
+                MsgBox("The file could not be loaded as a picture." & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "WebcamTX(SSTV) - Load Image")
+                Exit Sub
+            End Try
             Gbm = bmOldImage.Clone
 
             ' hold a copy of a possible high res image if one is loaded
-            GbmOriginal = New Bitmap(strFileName)
+            If GbmOriginal IsNot Nothing Then GbmOriginal.Dispose()
+            Using bmFile As New Bitmap(strFileName)
+                GbmOriginal = New Bitmap(bmFile)
+            End Using
             pbTX.Image = fnAdd_Text(Gbm.Clone, chkStamp.Checked, chkLive.Checked, chkCallsign.Checked)
             GsLastImageFilename = strFileName
         End If
@@ -757,7 +765,7 @@ Public Class frmTX
         If fnGrab_Image() Then
             vsp1.Visible = False
             vsp1.SignalToStop()
-            bCameraOn = False
+            Camera_Off()
         End If
     End Sub
 

@@ -29,7 +29,7 @@ Module modCWID
             Else
                 ' Characters with no pattern give an empty string, so only the gap after them is
                 ' sent.
-                sArray = cwData(j)            'get CW version of character from array
+                sArray = If(j <= 90, cwData(j), "") 'get CW version of character from array
                 For k As Integer = 0 To (sArray.Length - 1)   'for each dit or dah in the char
                     ' Each digit is the element length in dits: 1 for a dit, 3 for a dah.
                     Send_CW_Dit_Dah(Val(sArray.Substring(k, 1)), iShape) 'add to audio buffer

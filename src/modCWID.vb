@@ -21,7 +21,7 @@ Module modCWID
     Private MiAmplitude As Integer = 0
     ''' <summary>
     ''' Indexed by character code 0 to 90; characters with no code keep an empty string and send
-    ''' only the trailing gap.
+    ''' only the trailing gap, as do codes above 90.
     ''' </summary>
     Dim cwData(90) As String
     Dim MiLastPlayPos As Integer
@@ -56,7 +56,7 @@ Module modCWID
                 Send_Space(2)
             Else
                 ' Lookup CW for particular character
-                Dim sCode As String = cwData(sChar)
+                Dim sCode As String = If(sChar <= 90, cwData(sChar), "")
                 ' Process Dits and Dahs
                 For j As Integer = 0 To sCode.Length - 1
                     ' Val turns the digit into 1 or 3, the element's steady length in dits.

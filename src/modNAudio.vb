@@ -98,7 +98,7 @@ Module modNAudio
                     ' Compare short and long names to obtain full device name for selection list
                     For iDev = 0 To iCount - 1
                         ' Now compare the short name with the full names from NAudio and create the list
-                        GsSoundList.Add(fnGet_Long_Name(dev_short_name(iDev), dev_long_name, iCount))
+                        GsSoundList.Add(fnGet_Long_Name(dev_short_name(iDev), dev_long_name, dev_long_name.Count))
                     Next
                 End If
             Else

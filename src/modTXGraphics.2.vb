@@ -112,6 +112,8 @@ Module modTXGraphics
         Dim g As Graphics = Graphics.FromImage(bm_small)
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
         g.DrawImage(bm_large, 0, 0, 640, 512)
+        g.Dispose()
+        bm_large.Dispose()
         Return bm_small
     End Function
     Public Function fnResize_Image(ByVal bmSource As Bitmap, ByVal iWidth As Integer, ByVal iHeight As Integer) As Bitmap
@@ -176,13 +178,16 @@ Module modTXGraphics
         Dim ix As Integer
         Dim iy As Integer
 
+        Dim fntCall As New Font("Arial", 48, FontStyle.Bold)
+
         'Outline in black before drawing in the centre in yellow
         For iy = 26 To 34 Step 2
             For ix = 4 To 12 Step 2
-                g.DrawString(GsMyCall, New Font("Arial", 48, FontStyle.Bold), Brushes.Black, ix, iy)
+                g.DrawString(GsMyCall, fntCall, Brushes.Black, ix, iy)
             Next
         Next
-        g.DrawString(GsMyCall, New Font("Arial", 48, FontStyle.Bold), Brushes.Yellow, 8, 30)
+        g.DrawString(GsMyCall, fntCall, Brushes.Yellow, 8, 30)
+        fntCall.Dispose()
         g.Dispose()
         Return bm
 

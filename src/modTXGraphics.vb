@@ -36,9 +36,11 @@ Module modTXGraphics
             c = Color.FromArgb(CType(iLum, Integer), CType(iLum, Integer), CType(iLum, Integer))
             bSolid = New SolidBrush(c)
             g.FillRectangle(bSolid, i, iY, 40, iSize)
+            bSolid.Dispose()
             iLum += 17
             iX += 40
         Next
+        g.Dispose()
 
         Return bm
     End Function
@@ -70,6 +72,7 @@ Module modTXGraphics
         g.FillRectangle(New SolidBrush(Color.Red), 400, 0, 80, iSize)
         g.FillRectangle(New SolidBrush(Color.Blue), 480, 0, 80, iSize)
         g.FillRectangle(New SolidBrush(Color.Black), 560, 0, 80, iSize)
+        g.Dispose()
 
         Return bm
     End Function
@@ -105,6 +108,8 @@ Module modTXGraphics
 
         gTarget.InterpolationMode = InterpolationMode.HighQualityBicubic
         gTarget.DrawImage(bmSource, 0, 0, 640, 512)
+        gTarget.Dispose()
+        bmSource.Dispose()
 
         Return bmTarget
     End Function
@@ -177,11 +182,13 @@ Module modTXGraphics
         End If
         If bCallsign = True Then
             ' Draw large callsign text with outline
+            Dim bOutline As New SolidBrush(GoutlineColour)
             For x = 16 To 24 Step 2
                 For y = -4 To 4 Step 2
-                    g.DrawString(GsMyCall, Gfont, New SolidBrush(GoutlineColour), y, x)
+                    g.DrawString(GsMyCall, Gfont, bOutline, y, x)
                 Next
             Next
+            bOutline.Dispose()
 
             g.DrawString(GsMyCall, Gfont, New SolidBrush(GtextColour), 0, 20)
         End If
@@ -203,6 +210,7 @@ Module modTXGraphics
         g.DrawLine(Pens.Black, 0, 1, 640, 1)
         g.DrawLine(Pens.Black, 0, 2, 640, 2)
         g.DrawLine(Pens.Black, 0, 3, 640, 3)
+        g.Dispose()
         Return bm
     End Function
 

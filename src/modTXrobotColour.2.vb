@@ -16,7 +16,7 @@ Module modTXrobotColour
         ' The arguments are rows then columns, and the buffers are indexed as row * 160 + x.
         Fill_YUV_TX_Arrays(fnResize_Image(bm, 160, 120), 120, 160)
 
-        Create_Colour_Format1_Timing_Vector(6000, 1500, 366.875, 3000, 1000, 183.125, 160, 160, 120)
+        Create_Colour_Format1_Timing_Vector(6000, 2000, 366.875, 3000, 1000, 183.125, 160, 160, 120)
         GiOffset = 0
         GdPhase = 0
         Double_Bleep()

@@ -19,7 +19,7 @@ Module modTXrobotColour
         ' Format1 is used by the 12- and 36-bit modes, where chroma alternates by line. Format2 is
         ' used by the 24- and 72-bit modes, where every line carries both chroma signals. The
         ' trailing 160, 160, 120 match the image size.
-        Create_Colour_Format1_Timing_Vector(6000, 1500, 366.875, 3000, 1000, 183.125, 160, 160, 120)
+        Create_Colour_Format1_Timing_Vector(6000, 2000, 366.875, 3000, 1000, 183.125, 160, 160, 120)
 
         GiOffset = 0        ' Offset into timing vector array
         GdPhase = 0         ' Phrase back to zero

@@ -196,6 +196,21 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
+    ''' Answers an open-file dialog with sFile: types it into the file name box and presses Open.
+    ''' </summary>
+    Public Sub Choose_File(dlg As Form, sFile As String)
+        Dim qControls As New Queue(Of Control)({dlg})
+        Do While qControls.Count > 0
+            Dim ctl As Control = qControls.Dequeue()
+            For Each ctlChild As Control In ctl.Controls
+                qControls.Enqueue(ctlChild)
+            Next
+            If TypeOf ctl Is ComboBox AndAlso CType(ctl, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then ctl.Text = sFile
+        Loop
+        dlg.AcceptButton.PerformClick()
+    End Sub
+
+    ''' <summary>
     ''' Clicks a control that has no PerformClick, as the mouse does.
     ''' </summary>
     Public Sub Click(ctl As Control)

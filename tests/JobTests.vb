@@ -69,6 +69,14 @@ Public Class JobTests
                 Assert.Equal(Color.Red.ToArgb, bmPreview.GetPixel(150, 256).ToArgb)
                 Assert.Equal(Color.Blue.ToArgb, bmPreview.GetPixel(490, 256).ToArgb)
                 Assert.Equal(sFile, GsLastImageFilename)
+
+                ' A file that is no picture, chosen with Load Image, is reported and changes nothing.
+                Dim sText As String = Path.Combine(sCameraDir, "..", "notes.txt")
+                File.WriteAllText(sText, "no picture")
+                Dim sTitles = fnAnswer_Dialogs(Sub() Forms.frmTX.cmdLoad.PerformClick(), Sub(f) Choose_File(f, sText))
+                Assert.Equal({"WebcamTX(SSTV) - Load Image"}, sTitles)
+                Assert.Same(bmPreview, Forms.frmTX.pbTX.Image)
+                Assert.Equal(sFile, GsLastImageFilename)
             End Sub)
     End Sub
 
@@ -165,14 +173,23 @@ Public Class JobTests
                 Assert.Equal(Color.White.ToArgb, bm.GetPixel(620, 10).ToArgb)
                 Assert.Equal(Color.Magenta.ToArgb, bm.GetPixel(320, 256).ToArgb)
 
-                ' A click on the preview starts the camera, a click on the video grabs.
+                ' A click on the preview starts the camera; Grab Image then stops it and frees the buttons.
                 Forms.frmTX.cmdBars.PerformClick()
                 Click(Forms.frmTX.pbTX)
                 Assert.True(Forms.frmTX.vsp1.Visible)
                 Assert.True(Wait_For(Function() Forms.frmTX.vsp1.GetCurrentVideoFrame() IsNot Nothing), "no frame")
+                Forms.frmTX.cmdGrab.PerformClick()
+                Assert.True(Forms.frmTX.cmdTX.Enabled)
+
+                ' A click on the video grabs, and unticks the preview box.
+                Forms.frmTX.cmdBars.PerformClick()
+                Forms.frmTX.chkPreview.Checked = True
+                Assert.True(Wait_For(Function() Forms.frmTX.vsp1.GetCurrentVideoFrame() IsNot Nothing), "no frame")
                 Click(Forms.frmTX.vsp1)
                 Assert.False(Forms.frmTX.vsp1.Visible)
                 Assert.Equal(Color.Magenta.ToArgb, CType(Forms.frmTX.pbTX.Image, Bitmap).GetPixel(320, 256).ToArgb)
+                Assert.False(Forms.frmTX.chkPreview.Checked)
+                Assert.True(Forms.frmTX.cmdTX.Enabled)
             End Sub)
     End Sub
 

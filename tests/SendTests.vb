@@ -11,6 +11,7 @@ Public Class SendTests
     ''' </summary>
     <Theory>
     <InlineData(1, "01100000", 12.0, 120 * 162)>
+    <InlineData(2, "00000000", 12.0, 120 * 324)>
     <InlineData(4, "00010001", 36.0, 240 * 644)>
     <InlineData(3, "00100001", 24.0, 120 * 486)>
     <InlineData(6, "00110101", 114.290176, 256 * 965)>
@@ -89,6 +90,11 @@ Public Class SendTests
         Assert.InRange(iBursts(1)(1) - iBursts(1)(0), 3 * iDit + 30, 3 * iDit + 40)
         Assert.InRange(iBursts(1)(0) - iBursts(0)(1), 3 * iDit - 5, 3 * iDit + 10)
         Assert.InRange(fnFrequency(GBuffer, iBursts(1)(0) + 100, 3 * iDit - 200), 780, 820)
+
+        ' A character with no code past the table's end sends only its gap.
+        GiOffset = 0
+        Send_CW("_", 20, 800, 5)
+        Assert.True(GBuffer.Take(GiOffset).All(Function(b) b = 127))
     End Sub
 
     <Fact>
