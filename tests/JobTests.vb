@@ -70,9 +70,12 @@ Public Class JobTests
                 Assert.Equal(Color.Blue.ToArgb, bmPreview.GetPixel(490, 256).ToArgb)
                 Assert.Equal(sFile, GsLastImageFilename)
 
-                ' A file that is no picture, chosen with Load Image, is reported and changes nothing.
-                Dim sText As String = Path.Combine(sCameraDir, "..", "notes.txt")
+                ' A file that is no picture, chosen with Load Image, is reported and changes nothing. The
+                ' dialog opens in the pictures folder: here one with no pictures, as Mono's dialog can't
+                ' close while it draws their thumbnails.
+                Dim sText As String = Path.Combine(sSoundDir, "notes.txt")
                 File.WriteAllText(sText, "no picture")
+                Environment.SetEnvironmentVariable("XDG_PICTURES_DIR", sSoundDir)
                 Dim sTitles = fnAnswer_Dialogs(Sub() Forms.frmTX.cmdLoad.PerformClick(), Sub(f) Choose_File(f, sText))
                 Assert.Equal({"WebcamTX(SSTV) - Load Image"}, sTitles)
                 Assert.Same(bmPreview, Forms.frmTX.pbTX.Image)
