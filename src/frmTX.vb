@@ -44,7 +44,7 @@ Public Class frmTX
     ''' The window position is copied into the globals before Save_Settings so that it is stored
     ''' along with the other settings.
     ''' </summary>
-    Private Sub frmMain_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmTX_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' tidy up
         GiFormLeft = Me.Left
         GiFormTop = Me.Top
@@ -64,7 +64,7 @@ Public Class frmTX
     ''' an ID and before the mode sets the preview offset, and the video library is initialised
     ''' before any camera can be opened.
     ''' </summary>
-    Private Sub frmMain_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmTX_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         GsWindowsVersion = Environment.OSVersion.ToString
 
         Dim sVersion As String
@@ -145,9 +145,9 @@ Public Class frmTX
                 iNoise(x) = rndNoise.Next(iDegradeFactor)
             Next
             For x As Integer = 0 To GiOffset
-                Dim iCalc As Double
-                iCalc = (CInt(GBuffer(x)) + iNoise(x)) / 2
-                GBuffer(x) = CByte(iCalc)
+                Dim dCalc As Double
+                dCalc = (CInt(GBuffer(x)) + iNoise(x)) / 2
+                GBuffer(x) = CByte(dCalc)
             Next
         End If
 
@@ -166,10 +166,10 @@ Public Class frmTX
         ' should end before the timer calls TX_Finished.
         timerTX.Enabled = True
 
-        Dim th2 As System.Threading.Thread
-        th2 = New System.Threading.Thread(AddressOf Play_Sound_With_Naudio)
-        th2.IsBackground = True ' needed to allow application to exit if QSY while tx in progres
-        th2.Start()
+        Dim thPlay As System.Threading.Thread
+        thPlay = New System.Threading.Thread(AddressOf Play_Sound_With_NAudio)
+        thPlay.IsBackground = True ' needed to allow application to exit if QSY while tx in progres
+        thPlay.Start()
 
         TX_Cursor_On()
     End Sub
@@ -286,14 +286,14 @@ Public Class frmTX
                 bm = New Bitmap(bm, New Size(640, 480))
             End If
 
-            Dim bm521 As New Bitmap(640, 512)
-            Dim g As Graphics = Graphics.FromImage(bm521)
+            Dim bm512 As New Bitmap(640, 512)
+            Dim g As Graphics = Graphics.FromImage(bm512)
             g.DrawImage(bm, 0, 32)
             g.Dispose()
-            Dim cm As Bitmap = fnAdd_Header(bm521, "Greyscale")
+            Dim cm As Bitmap = fnAdd_Header(bm512, "Greyscale")
             pbTX.Image = cm
 
-            Gbm = bm521.Clone
+            Gbm = bm512.Clone
 
             pbTX.Image = fnAdd_Text(Gbm.Clone, chkStamp.Checked, chkLive.Checked, chkCallsign.Checked)
 
@@ -742,7 +742,7 @@ Public Class frmTX
     ''' <summary>
     ''' Runs once after activation, restoring the normal window state and switching itself off.
     ''' </summary>
-    Private Sub timerStartUp_Tick(sender As System.Object, e As System.EventArgs) Handles timerStartup.Tick
+    Private Sub timerStartup_Tick(sender As System.Object, e As System.EventArgs) Handles timerStartup.Tick
         ' Attempt to force the task bar icon to disappear while permanently minimising the program 
         WindowState = FormWindowState.Normal
         timerStartup.Enabled = False
@@ -920,10 +920,10 @@ Public Class frmTX
         timerTX.Interval = dWaveOutTime + 100
         timerTX.Enabled = True
 
-        Dim th2 As System.Threading.Thread
-        th2 = New System.Threading.Thread(AddressOf Play_Sound_With_Naudio)
-        th2.IsBackground = True ' needed to allow application to exit if QSY while tx in progres
-        th2.Start()
+        Dim thPlay As System.Threading.Thread
+        thPlay = New System.Threading.Thread(AddressOf Play_Sound_With_NAudio)
+        thPlay.IsBackground = True ' needed to allow application to exit if QSY while tx in progres
+        thPlay.Start()
     End Sub
 
     Private Sub chk1750Hz_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chk1750Hz.CheckedChanged
@@ -947,7 +947,7 @@ Public Class frmTX
     ''' or sends the current picture at once. The count keeps running during the send, so with 300
     ''' seconds a send starts every 300 ticks.
     ''' </summary>
-    Private Sub timerCountdown_Tick(sender As System.Object, e As System.EventArgs) Handles timerBeaconCountdown.Tick
+    Private Sub timerBeaconCountdown_Tick(sender As System.Object, e As System.EventArgs) Handles timerBeaconCountdown.Tick
         ' Timer to countdown to the next beacon TX event
         ' Check for TX watchdog times too
         MiBeaconCountdown -= 1
@@ -966,7 +966,7 @@ Public Class frmTX
     End Sub
 
     ''' <summary>
-    ''' Stores the choice that frmMain_Shown reads to switch the beacon on at startup.
+    ''' Stores the choice that frmTX_Shown reads to switch the beacon on at startup.
     ''' </summary>
     Private Sub chkBeaconOnAtStartup_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkBeaconOnAtStartup.CheckedChanged
         If chkBeaconOnAtStartup.Checked Then

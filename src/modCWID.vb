@@ -48,15 +48,15 @@ Module modCWID
         MiY = 0
 
         For i As Integer = 0 To sText.Length - 1
-            Dim sChar As Integer = Asc(sText.Substring(i, 1))
+            Dim iChar As Integer = Asc(sText.Substring(i, 1))
             ' Word space: these 2 dits, the trailing 2 below and the previous character's 3-dit
             ' gap add up to 7 dits.
-            If sChar = 32 Then
+            If iChar = 32 Then
                 ' space
                 Send_Space(2)
             Else
                 ' Lookup CW for particular character
-                Dim sCode As String = If(sChar <= 90, cwData(sChar), "")
+                Dim sCode As String = If(iChar <= 90, cwData(iChar), "")
                 ' Process Dits and Dahs
                 For j As Integer = 0 To sCode.Length - 1
                     ' Val turns the digit into 1 or 3, the element's steady length in dits.

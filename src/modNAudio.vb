@@ -3,7 +3,7 @@ Imports NAudio.Wave
 
 ''' <summary>
 ''' Plays the samples gathered in GBuffer through NAudio's WaveOut and builds the sound output
-''' device list. Play_Sound_With_Naudio pads the buffer with a second of midpoint samples, wraps it
+''' device list. Play_Sound_With_NAudio pads the buffer with a second of midpoint samples, wraps it
 ''' as 8-bit mono 11025 Hz PCM and plays it on device GiSoundOutID. Get_Sound_Device_List fills
 ''' GsSoundList in WaveOut device order. It pairs each short WaveOut product name with the first
 ''' longer endpoint name that contains it. fnGet_ID_From_Device_Name maps a stored name back to a
@@ -16,7 +16,7 @@ Module modNAudio
     ''' </summary>
     Public NAudioWaveOut As New WaveOut()
 
-    Public Sub Play_Sound_With_Naudio()
+    Public Sub Play_Sound_With_NAudio()
         ' 11025 samples of 127 add one second near the 8-bit midpoint after the generated tones.
         For i As Integer = 1 To 11025
             GBuffer(GiOffset) = 127

@@ -27,17 +27,17 @@ Module modTXGraphics
         Dim g As Graphics = Graphics.FromImage(bm)
         Dim c As Color
         Dim bSolid As Brush
-        Dim iLum As Double
+        Dim dLum As Double
         Dim iX As Integer
         Dim iY As Integer
         ' i runs 0, 40, …, 600, giving sixteen 40-pixel bars across 640 pixels, with grey levels
         ' rising by 17 from 0 to 255.
         For i As Integer = 0 To 600 Step 40
-            c = Color.FromArgb(CType(iLum, Integer), CType(iLum, Integer), CType(iLum, Integer))
+            c = Color.FromArgb(CType(dLum, Integer), CType(dLum, Integer), CType(dLum, Integer))
             bSolid = New SolidBrush(c)
             g.FillRectangle(bSolid, i, iY, 40, iSize)
             bSolid.Dispose()
-            iLum += 17
+            dLum += 17
             iX += 40
         Next
         g.Dispose()

@@ -8,7 +8,7 @@ Module modTXmartin_scottie
     ''' </summary>
     Public Sub TX_Martin(ByVal bm As Bitmap, ByVal sMode As String)
         'Minimal support for virtual comms programs. No animations, only top down scan line by scane line
-        'Resize the image pixel_outure to fit the transmission mode
+        'Resize the image to fit the transmission mode
         bm = fnResize_Image(bm, 320, 256)
         GiOffset = 0
         GdPhase = 0
@@ -81,7 +81,7 @@ Module modTXmartin_scottie
     ''' </summary>
     Public Sub TX_Scottie(ByVal bm As Bitmap, ByVal sMode As String)
         'Minimal support for virtual comms programs. No animations, only top down scanning
-        'Resize the image pixel_outure to fit the transmission mode
+        'Resize the image to fit the transmission mode
         bm = fnResize_Image(bm, 320, 256)
         GiOffset = 0
         GdPhase = 0

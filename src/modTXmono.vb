@@ -6,7 +6,7 @@ Module modTXmono
     ''' </summary>
     Public Sub TX_BW(ByVal bm As Bitmap)
 
-        'Resize the image pixel_outure to fit the transmission mode
+        'Resize the image to fit the transmission mode
         bm = fnResize_Image(bm, 160, 120)
         GiOffset = 0
         GdPhase = 0
@@ -22,18 +22,18 @@ Module modTXmono
         End If
 
         Using fbm As New FastPix(bm)
-            For line_outure As Integer = 0 To 119
-                Sine(1200, GiTimeVector(line_outure * 162))  'sync
-                Sine(1500, GiTimeVector((line_outure * 162) + 1))  'porch
+            For line As Integer = 0 To 119
+                Sine(1200, GiTimeVector(line * 162))  'sync
+                Sine(1500, GiTimeVector((line * 162) + 1))  'porch
 
                 For i As Integer = 0 To 159
-                    Dim x As Color = fbm.GetPixel(i, line_outure)
+                    Dim x As Color = fbm.GetPixel(i, line)
                     ' The weights sum to 1, so grey spans 0–255 and the tone spans 1540 Hz to
                     ' about 2267 Hz (1540 + 255×2.85). Assigning to Integer rounds the weighted
                     ' sum.
                     Dim Gray As Integer = (x.R * 0.3 + x.G * 0.59 + x.B * 0.11)
 
-                    Sine((1540 + Gray * 2.85), GiTimeVector((line_outure * 162) + i + 2))
+                    Sine((1540 + Gray * 2.85), GiTimeVector((line * 162) + i + 2))
                 Next
 
             Next

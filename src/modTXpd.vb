@@ -89,10 +89,10 @@ Module modTXpd
 
             'Start with the synchronising pulses
 
-            Sine(1200, giTimeVector(i)) 'Display goes to black here.
+            Sine(1200, GiTimeVector(i)) 'Display goes to black here.
             i += 1
 
-            Sine(1500, giTimeVector(i)) 'Then black...
+            Sine(1500, GiTimeVector(i)) 'Then black...
 
             'This is the odd-numbered line (starting with 1) with (FULL) luminance, red & blue data
 
@@ -102,41 +102,41 @@ Module modTXpd
             For dot = 0 To d - 1
                 ' Values map linearly from 1500 Hz, so 0 gives 1500 Hz and 255 gives 1500 +
                 ' 255*3.137 = 2299.9 Hz.
-                Sine(1500 + GlumBuffer(ls * d + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer(ls * d + dot) * 3.137, GiTimeVector(i))
                 i += 1
                 Mtemp = i          ' debugg - check timing at end of Full luminance data
             Next dot
 
             'Red data
 
-            Dim Y_G1, Y_G2, Red As Integer
+            Dim R_Y1, R_Y2, Red As Integer
 
             For dot = 0 To d - 1
 
-                Y_G1 = GryBuffer(ls * d + dot)          ' Red for this & next line
-                Y_G2 = GryBuffer((ls + 1) * d + dot)
+                R_Y1 = GryBuffer(ls * d + dot)          ' Red for this & next line
+                R_Y2 = GryBuffer((ls + 1) * d + dot)
 
                 ' / is floating division and CInt rounds halves to even, so 100 and 101 average to
                 ' 100.5 and send 100.
-                Red = CInt((Y_G1 + Y_G2) / 2)
+                Red = CInt((R_Y1 + R_Y2) / 2)
 
-                Sine(1500 + Red * 3.137, giTimeVector(i))
+                Sine(1500 + Red * 3.137, GiTimeVector(i))
                 i += 1
                 Mtemp = i          ' debug - check timing at end of (R-Y)
             Next dot
 
             'Blue data
 
-            Dim B_A1, B_A2, Blue As Integer
+            Dim B_Y1, B_Y2, Blue As Integer
 
             For dot = 0 To d - 1
 
-                B_A1 = GbyBuffer(ls * d + dot)
-                B_A2 = GbyBuffer((ls + 1) * d + dot)
+                B_Y1 = GbyBuffer(ls * d + dot)
+                B_Y2 = GbyBuffer((ls + 1) * d + dot)
 
-                Blue = CInt((B_A1 + B_A2) / 2)
+                Blue = CInt((B_Y1 + B_Y2) / 2)
 
-                Sine(1500 + Blue * 3.137, giTimeVector(i))
+                Sine(1500 + Blue * 3.137, GiTimeVector(i))
                 i += 1
                 Mtemp = i          ' debug - check timing at end of (B-Y)
             Next dot
@@ -146,7 +146,7 @@ Module modTXpd
 
                 ' The second row of the pair gets its own luminance but shares the chroma sent
                 ' above.
-                Sine(1500 + GlumBuffer((ls + 1) * d + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer((ls + 1) * d + dot) * 3.137, GiTimeVector(i))
                 i += 1
                 Mtemp = i          ' debugg - check timing at end of Full luminance data (B-Y)
             Next dot

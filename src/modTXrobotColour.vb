@@ -22,7 +22,7 @@ Module modTXrobotColour
         Create_Colour_Format1_Timing_Vector(6000, 2000, 366.875, 3000, 1000, 183.125, 160, 160, 120)
 
         GiOffset = 0        ' Offset into timing vector array
-        GdPhase = 0         ' Phrase back to zero
+        GdPhase = 0         ' Phase back to zero
 
         Double_Bleep("start")     'Send the 1ms bleeps to start the SSTV transmission
 
@@ -38,13 +38,13 @@ Module modTXrobotColour
 
             'Start with the synchronising pulse
 
-            Sine(1200, giTimeVector(i))     'Sync pulse
+            Sine(1200, GiTimeVector(i))     'Sync pulse
 
             i += 1
 
             'Follow this with the "porch", to set the black level
 
-            Sine(1500, giTimeVector(i))     '"Porch" to set black level
+            Sine(1500, GiTimeVector(i))     '"Porch" to set black level
 
             i += 1
 
@@ -54,7 +54,7 @@ Module modTXrobotColour
             For dot = 0 To 159
                 ' Luminance uses the same 1500 + value * 3.137 mapping as chroma, so value 0 sends
                 ' 1500 Hz, the same tone as the porch.
-                Sine(1500 + GlumBuffer(line * 160 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer(line * 160 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -64,13 +64,13 @@ Module modTXrobotColour
 
                 'even line
 
-                Sine(1500, giTimeVector(i))  'Black level to set "porch"
+                Sine(1500, GiTimeVector(i))  'Black level to set "porch"
 
                 i += 1
 
                 ' The separator before R-Y starts at 1500 Hz and the one before B-Y starts at 2300
                 ' Hz, while the 1900 Hz tone after it is the same in both.
-                Sine(1900, giTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal example
+                Sine(1900, GiTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal example
 
                 i += 1
 
@@ -91,7 +91,7 @@ Module modTXrobotColour
                     ' CInt rounds halves to even, so 10 and 13 average to 11.5 and send 12.
                     sample3 = CInt((sample1 + sample2) / 2)
 
-                    Sine(1500 + sample3 * 3.137, giTimeVector(i))
+                    Sine(1500 + sample3 * 3.137, GiTimeVector(i))
 
                     i += 1
 
@@ -105,11 +105,11 @@ Module modTXrobotColour
 
                 Dim t As Integer
 
-                Sine(2300, giTimeVector(i))  'Porch to define phase (for U-Y signal)
+                Sine(2300, GiTimeVector(i))  'Porch to define phase (for U-Y signal)
 
                 i += 1
 
-                Sine(1900, giTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
+                Sine(1900, GiTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
 
                 i += 1
 
@@ -128,7 +128,7 @@ Module modTXrobotColour
 
                     sample3 = CInt((sample1 + sample2) / 2)
 
-                    Sine(1500 + sample3 * 3.137, giTimeVector(i))
+                    Sine(1500 + sample3 * 3.137, GiTimeVector(i))
 
                     i += 1
 
@@ -176,7 +176,7 @@ Module modTXrobotColour
         Create_Colour_Format2_Timing_Vector(6000, 2000, 575.0, 3000, 1000, 287.5, 160, 160, 120)
 
         GiOffset = 0        ' Offset into timing vector array
-        GdPhase = 0         ' Phrase back to zero
+        GdPhase = 0         ' Phase back to zero
 
         Double_Bleep("start")     'Send the 1ms bleeps to start the SSTV transmission
 
@@ -189,13 +189,13 @@ Module modTXrobotColour
 
             'Start with the synchronising pulse
 
-            Sine(1200, giTimeVector(i))     'Sync pulse
+            Sine(1200, GiTimeVector(i))     'Sync pulse
 
             i += 1
 
             'Follow this with the "porch", to set the black level
 
-            Sine(1500, giTimeVector(i))     '"Porch" to set black level
+            Sine(1500, GiTimeVector(i))     '"Porch" to set black level
 
             i += 1
 
@@ -203,7 +203,7 @@ Module modTXrobotColour
 
             Dim dot As Integer
             For dot = 0 To 159
-                Sine(1500 + GlumBuffer(line * 160 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer(line * 160 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -211,13 +211,13 @@ Module modTXrobotColour
 
             'V-Y data - Special Sync and then red data (160 dots)
 
-            Sine(1500, giTimeVector(i))  'Black level to set "porch"
+            Sine(1500, GiTimeVector(i))  'Black level to set "porch"
 
             i += 1
 
             ' The separators match the 12-bit mode, 1500 then 1900 Hz before R-Y and 2300 then
             ' 1900 Hz before B-Y, but here every line carries both.
-            Sine(1900, giTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal
+            Sine(1900, GiTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal
 
             i += 1
 
@@ -227,7 +227,7 @@ Module modTXrobotColour
 
                 ' Chroma comes straight from this line's own row, with no neighbour averaging, so
                 ' no line reads outside the 120 rows.
-                Sine(1500 + GryBuffer(line * 160 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GryBuffer(line * 160 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -237,11 +237,11 @@ Module modTXrobotColour
 
             'U-Y data - Special Sync and then blue data (160 dots)
 
-            Sine(2300, giTimeVector(i))  'Sync level to define phase for U-Y signal
+            Sine(2300, GiTimeVector(i))  'Sync level to define phase for U-Y signal
 
             i += 1
 
-            Sine(1900, giTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
+            Sine(1900, GiTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
 
             i += 1
 
@@ -249,7 +249,7 @@ Module modTXrobotColour
 
             For dot = 0 To 159
 
-                Sine(1500 + GbyBuffer(line * 160 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GbyBuffer(line * 160 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -291,7 +291,7 @@ Module modTXrobotColour
         Create_Colour_Format2_Timing_Vector(9000, 3000, 431.25, 4500, 1500, 215.625, 320, 320, 240)
 
         GiOffset = 0        ' Offset into timing vector array
-        GdPhase = 0         ' Phrase back to zero
+        GdPhase = 0         ' Phase back to zero
 
         Double_Bleep("start")     'Send the 1ms bleeps to start the SSTV transmission
 
@@ -306,13 +306,13 @@ Module modTXrobotColour
 
             'Start with the synchronising pulse
 
-            Sine(1200, giTimeVector(i))     'Sync pulse
+            Sine(1200, GiTimeVector(i))     'Sync pulse
 
             i += 1
 
             'Follow this with the "porch", to set the black level
 
-            Sine(1500, giTimeVector(i))     '"Porch" to set black level
+            Sine(1500, GiTimeVector(i))     '"Porch" to set black level
 
             i += 1
 
@@ -320,7 +320,7 @@ Module modTXrobotColour
 
             Dim dot As Integer
             For dot = 0 To 319
-                Sine(1500 + GlumBuffer(line * 320 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer(line * 320 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -328,11 +328,11 @@ Module modTXrobotColour
 
             'V-Y data - Special Sync and then red data (320 dots)
 
-            Sine(1500, giTimeVector(i))  'Black level to set "porch"
+            Sine(1500, GiTimeVector(i))  'Black level to set "porch"
 
             i += 1
 
-            Sine(1900, giTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal
+            Sine(1900, GiTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal
 
             i += 1
 
@@ -340,7 +340,7 @@ Module modTXrobotColour
 
             For dot = 0 To 319
 
-                Sine(1500 + GryBuffer(line * 320 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GryBuffer(line * 320 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -350,11 +350,11 @@ Module modTXrobotColour
 
             'U-Y data - Special Sync and then blue data (320 dots)
 
-            Sine(2300, giTimeVector(i))  'Sync level to define phase for U-Y signal
+            Sine(2300, GiTimeVector(i))  'Sync level to define phase for U-Y signal
 
             i += 1
 
-            Sine(1900, giTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
+            Sine(1900, GiTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
 
             i += 1
 
@@ -362,7 +362,7 @@ Module modTXrobotColour
 
             For dot = 0 To 319
 
-                Sine(1500 + GbyBuffer(line * 320 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GbyBuffer(line * 320 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -405,7 +405,7 @@ Module modTXrobotColour
         Create_Colour_Format1_Timing_Vector(9000, 3000, 275.0, 4500, 1500, 137.5, 320, 320, 240)
 
         GiOffset = 0        ' Offset into timing vector array
-        GdPhase = 0         ' Phrase back to zero
+        GdPhase = 0         ' Phase back to zero
 
         Double_Bleep("start")     'Send the 1ms bleeps to start the SSTV transmission
 
@@ -418,13 +418,13 @@ Module modTXrobotColour
 
             'Start with the synchronising pulse
 
-            Sine(1200, giTimeVector(i))     'Sync pulse
+            Sine(1200, GiTimeVector(i))     'Sync pulse
 
             i += 1
 
             'Follow this with the "porch", to set the black level
 
-            Sine(1500, giTimeVector(i))     '"Porch" to set black level
+            Sine(1500, GiTimeVector(i))     '"Porch" to set black level
 
             i += 1
 
@@ -432,7 +432,7 @@ Module modTXrobotColour
 
             Dim dot As Integer
             For dot = 0 To 319
-                Sine(1500 + GlumBuffer(line * 320 + dot) * 3.137, giTimeVector(i))
+                Sine(1500 + GlumBuffer(line * 320 + dot) * 3.137, GiTimeVector(i))
 
                 i += 1
 
@@ -444,11 +444,11 @@ Module modTXrobotColour
 
                 'even line
 
-                Sine(1500, giTimeVector(i))  'Black level to set "porch"
+                Sine(1500, GiTimeVector(i))  'Black level to set "porch"
 
                 i += 1
 
-                Sine(1900, giTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal example
+                Sine(1900, GiTimeVector(i))  'Red (pseudo) colour data level to define phase for V-Y signal example
 
                 i += 1
 
@@ -466,7 +466,7 @@ Module modTXrobotColour
 
                     sample3 = CInt((sample1 + sample2) / 2)
 
-                    Sine(1500 + sample3 * 3.137, giTimeVector(i))
+                    Sine(1500 + sample3 * 3.137, GiTimeVector(i))
 
                     i += 1
 
@@ -480,11 +480,11 @@ Module modTXrobotColour
 
                 Dim t As Integer
 
-                Sine(2300, giTimeVector(i))  'Porch to define phase (for U-Y signal)
+                Sine(2300, GiTimeVector(i))  'Porch to define phase (for U-Y signal)
 
                 i += 1
 
-                Sine(1900, giTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
+                Sine(1900, GiTimeVector(i))  'Blue (pseudo) colour data level to define phase for U-Y signal
 
                 i += 1
 
@@ -502,7 +502,7 @@ Module modTXrobotColour
 
                     sample3 = CInt((sample1 + sample2) / 2)
 
-                    Sine(1500 + sample3 * 3.137, giTimeVector(i))
+                    Sine(1500 + sample3 * 3.137, GiTimeVector(i))
 
                     i += 1
 

@@ -54,7 +54,9 @@ Friend Module Harness
         Settings.Reset()
         ' The stand-in device, so that no "device missing" message waits for a click.
         Settings.SoundOutName = sDevice
+        ' The globals outlive a test; the program starts with no picture and an empty camera list.
         Gbm = Nothing
+        GsCameraList.Clear()
         GbDesktopMode = False
     End Sub
 

@@ -1,8 +1,8 @@
 ''' <summary>
-''' One test for each job of the program, run as a user runs it: through the forms, their buttons
-''' and boxes.
+''' What a user does with the program, run as a user runs it: through the forms, their buttons and
+''' boxes.
 ''' </summary>
-Public Class JobTests
+Public Class UserTests
 
     <Fact>
     Public Sub Start_Opens_The_Transmit_Window()
