@@ -146,7 +146,7 @@ Public Class frmTX
             Next
             For x As Integer = 0 To GiOffset
                 Dim dCalc As Double
-                dCalc = (CInt(GBuffer(x)) + iNoise(x)) / 2
+                dCalc = (GBuffer(x) + iNoise(x)) / 2
                 GBuffer(x) = CByte(dCalc)
             Next
         End If
@@ -154,10 +154,10 @@ Public Class frmTX
         pbTXON.Image = My.Resources.ResourceManager.GetObject("txon3")
         ' How long will we be sending audio for?
         Dim dWaveOutTime As Double
-        ' Time taken = w*l*1000*9.070294784580499e-5
+        ' Time taken = w*l*1000/11025, as 1/11025 = 9.070294784580499e-5
         ' = 104247*1000*9.070294784580499e-5
         ' = 9.45549947409897 secs
-        dWaveOutTime = (9.070294784580499 * 0.00001 * GiOffset * 1000)
+        dWaveOutTime = GiOffset / GiSamplingRate * 1000
 
         ' Set up a timer to match the wave out duration
         timerTX.Interval = dWaveOutTime + 100
@@ -276,10 +276,9 @@ Public Class frmTX
     ''' </summary>
     Private Function fnGrab_Image() As Boolean
         Try
-            Dim bm As New Bitmap(640, 480)
             ' No frame yet makes this Nothing; the size check below then throws into the Catch,
             ' which reports the player as not ready and returns False.
-            bm = vsp1.GetCurrentVideoFrame
+            Dim bm As Bitmap = vsp1.GetCurrentVideoFrame
 
             If bm.Width <> 640 Or bm.Height <> 480 Then
                 ' Resize the bitmap to 640 x 480. 
@@ -290,8 +289,7 @@ Public Class frmTX
             Dim g As Graphics = Graphics.FromImage(bm512)
             g.DrawImage(bm, 0, 32)
             g.Dispose()
-            Dim cm As Bitmap = fnAdd_Header(bm512, "Greyscale")
-            pbTX.Image = cm
+            pbTX.Image = fnAdd_Header(bm512, "Greyscale")
 
             Gbm = bm512.Clone
 
@@ -571,9 +569,7 @@ Public Class frmTX
     End Sub
 
     Private Sub cmbHeader_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbHeader.SelectedIndexChanged
-        Dim cm As Bitmap
-        cm = fnAdd_Header(pbTX.Image, cmbHeader.Text)
-        pbTX.Image = cm
+        pbTX.Image = fnAdd_Header(pbTX.Image, cmbHeader.Text)
     End Sub
 
     Private Sub timerCursor_Tick(sender As System.Object, e As System.EventArgs) Handles timerCursor.Tick
@@ -911,10 +907,10 @@ Public Class frmTX
         Send_1750Hz_Toneburst(3)
         ' How long will we be sending audio for?
         Dim dWaveOutTime As Double
-        ' Time taken = w*l*1000*9.070294784580499e-5
+        ' Time taken = w*l*1000/11025, as 1/11025 = 9.070294784580499e-5
         ' = 104247*1000*9.070294784580499e-5
         ' = 9.45549947409897 secs
-        dWaveOutTime = (9.070294784580499 * 0.00001 * GiOffset * 1000)
+        dWaveOutTime = GiOffset / GiSamplingRate * 1000
 
         ' Set up a timer to match the wave out duration
         timerTX.Interval = dWaveOutTime + 100

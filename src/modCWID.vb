@@ -41,10 +41,10 @@ Module modCWID
 
         ' A dit lasts 1.2/WPM seconds, so at 20 WPM this is 11025 × 0.06 = 661.5 samples, which
         ' the conversion rounds to 662.
-        MiDitLen = CType(11025 / (iWPM / 1.2), Integer)
+        MiDitLen = CType(GiSamplingRate / (iWPM / 1.2), Integer)
         ' Radians advanced per sample, so MdF × MiY stays one continuous sine across elements and
         ' gaps.
-        MdF = 2 * GpiPi * iFreq / 11025
+        MdF = 2 * GpiPi * iFreq / GiSamplingRate
         MiY = 0
 
         For i As Integer = 0 To sText.Length - 1

@@ -18,7 +18,7 @@ Module modNAudio
 
     Public Sub Play_Sound_With_NAudio()
         ' 11025 samples of 127 add one second near the 8-bit midpoint after the generated tones.
-        For i As Integer = 1 To 11025
+        For i As Integer = 1 To GiSamplingRate
             GBuffer(GiOffset) = 127
             GiOffset += 1
         Next
@@ -33,7 +33,7 @@ Module modNAudio
         Dim wavfe As WaveFormat
 
         'Tell the WaveFormat What you need, Sample Rate , Bits Per Sampe , Channels
-        wavfe = New WaveFormat(11025, 8, 1)
+        wavfe = New WaveFormat(GiSamplingRate, 8, 1)
 
         'Create the stream
         Dim wavstr As RawSourceWaveStream
@@ -92,7 +92,7 @@ Module modNAudio
                     ' match the WaveOut devices.
                     For Each dev In DeviceEnumerator
                         ' Add the full audio output device names
-                        dev_long_name.Add(dev.FriendlyName.ToString)
+                        dev_long_name.Add(dev.FriendlyName)
                     Next
 
                     ' Compare short and long names to obtain full device name for selection list
@@ -126,22 +126,19 @@ Module modNAudio
         ' sLong=full name from NAudio.CoreAudioApi.MMDeviceEnumerator
         ' iDeviceCount=# of devices found
 
-        Dim s As String = ""
-
         ' Match the short device name within the long name - fixes a problem with XP
         For iDev = 0 To iDeviceCount - 1
             ' Now compare the short name with the full names from NAudio and create the list
-            Dim DevNames = sLong(iDev)
             ' Contains is ordinal and case-sensitive, so the short name must appear exactly as
             ' WaveOut reports it.
-            If DevNames.Contains(sShort) Then
+            If sLong(iDev).Contains(sShort) Then
                 ' If there's a match
 
                 Return sLong(iDev)
             End If
         Next
 
-        Return s
+        Return ""
     End Function
 
     ''' <summary>

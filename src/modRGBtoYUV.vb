@@ -10,9 +10,9 @@ Module modRGBtoYUV
 
         Dim yuv(2) As Byte
 
-        yuv(0) = CType(16 + 0.003906 * (65.738 * CDbl(r) + 129.057 * CDbl(g) + 25.064 * CDbl(b)), Byte) '0 to 255
-        yuv(1) = CType(128 + 0.003906 * (112.439 * CDbl(r) + -94.154 * CDbl(g) + -18.285 * CDbl(b)), Byte)   '-0.436 to 0.436
-        yuv(2) = CType(128 + 0.003906 * (-37.945 * CDbl(r) + -74.494 * CDbl(g) + + 112.439 * CDbl(b)), Byte)  '-0.615 to 0.615
+        yuv(0) = CType(16 + 0.003906 * (65.738 * r + 129.057 * g + 25.064 * b), Byte) '0 to 255
+        yuv(1) = CType(128 + 0.003906 * (112.439 * r + -94.154 * g + -18.285 * b), Byte)   '-0.436 to 0.436
+        yuv(2) = CType(128 + 0.003906 * (-37.945 * r + -74.494 * g + 112.439 * b), Byte)  '-0.615 to 0.615
 
         Return yuv
 
@@ -32,10 +32,7 @@ Module modRGBtoYUV
             For j As Integer = 0 To iLines - 1
                 For k As Integer = 0 To iPixels - 1
                     clrc = fbm.GetPixel(k, j)
-                    Dim r As Byte = CByte(clrc.R)
-                    Dim g As Byte = CByte(clrc.G)
-                    Dim b As Byte = CByte(clrc.B)
-                    yuvt = fnRGBtoYUV(r, g, b)
+                    yuvt = fnRGBtoYUV(clrc.R, clrc.G, clrc.B)
                     GlumBuffer(i) = yuvt(0)
                     GryBuffer(i) = yuvt(1)
                     GbyBuffer(i) = yuvt(2)

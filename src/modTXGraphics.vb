@@ -16,19 +16,10 @@ Module modTXGraphics
     ''' Draws on bm itself and returns bm; the bars start at the top edge and are iSize pixels tall.
     ''' </summary>
     Public Function fnGreyscale(ByVal bm As Bitmap, iSize As Integer) As Bitmap
-        Dim bmNew As Bitmap
-
-        If iSize = 512 Then
-            bmNew = New Bitmap(640, 512)
-        Else
-            bmNew = bm
-        End If
-
         Dim g As Graphics = Graphics.FromImage(bm)
         Dim c As Color
         Dim bSolid As Brush
         Dim dLum As Double
-        Dim iX As Integer
         Dim iY As Integer
         ' i runs 0, 40, …, 600, giving sixteen 40-pixel bars across 640 pixels, with grey levels
         ' rising by 17 from 0 to 255.
@@ -38,7 +29,6 @@ Module modTXGraphics
             g.FillRectangle(bSolid, i, iY, 40, iSize)
             bSolid.Dispose()
             dLum += 17
-            iX += 40
         Next
         g.Dispose()
 
@@ -54,14 +44,6 @@ Module modTXGraphics
     ''' itself.
     ''' </summary>
     Public Function fnColourBars(ByVal bm As Bitmap, iSize As Integer) As Bitmap
-        Dim bmNew As Bitmap
-
-        If iSize = 512 Then
-            bmNew = New Bitmap(640, 512)
-        Else
-            bmNew = bm
-        End If
-
         Dim g As Graphics = Graphics.FromImage(bm)
         ' Rectangle(x, y, width, height)
         g.FillRectangle(New SolidBrush(Color.White), 0, 0, 80, iSize)
