@@ -262,11 +262,7 @@ Public Class frmTX
     ''' preview running for another try.
     ''' </summary>
     Private Sub Grab_Image()
-        If fnGrab_Image() Then
-            vsp1.Visible = False
-            vsp1.SignalToStop()
-            Camera_Off()
-        End If
+        If fnGrab_Image() Then Camera_Off()
     End Sub
 
     ''' <summary>
@@ -758,11 +754,7 @@ Public Class frmTX
     ''' </summary>
     Private Sub vsp1_Click(sender As Object, e As System.EventArgs) Handles vsp1.Click
         ' Grab and select image
-        If fnGrab_Image() Then
-            vsp1.Visible = False
-            vsp1.SignalToStop()
-            Camera_Off()
-        End If
+        Grab_Image()
     End Sub
 
     ''' <summary>
